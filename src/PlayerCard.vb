@@ -14,6 +14,7 @@ Partial Public Class playercard
     Private sColor6 As String
 
     Public Sub OnShowFromLink(webui As ElectricUI.WebUI, activePageHandler As ElectricUI.IPageHandler, quueryStringParams As Dictionary(Of String, Object)) Implements ElectricUI.IPageModal.OnShowFromLink
+        g_SelectedPID = quueryStringParams("playerID")
     End Sub
 
     Public Sub OnHostPageLoad(webui As ElectricUI.WebUI, activePageHandler As ElectricUI.IPageHandler) Implements ElectricUI.IPageModal.OnHostPageLoad

@@ -1,5 +1,5 @@
 Partial Public Class playercard
-    Inherits ElectricUI.IPageModal
+    Implements ElectricUI.IPageModal
 #Region "Display Individual Player"
     ''' <summary>
     ''' Fills four page sections straight away through g_webUI.html (ratings, contract, career
@@ -375,11 +375,11 @@ Partial Public Class playercard
                         ' The "0,000" format forces four digits: 1500 shows as "1,500", and 750
                         ' shows as "0,750".
                         ctDisplay(i) = "$" & Format(.GetContractYear(i), "0,000")
-                        If .GetOptionType(1) = 1 Then
+                        If .GetOptionType(i) = 1 Then
                             ctDisplay(i) = ctDisplay(i) & " (p)"
-                        ElseIf .GetOptionType(1) = 2 Then
+                        ElseIf .GetOptionType(i) = 2 Then
                             ctDisplay(i) = ctDisplay(i) & " (t)"
-                        ElseIf .GetOptionType(1) = 3 Then
+                        ElseIf .GetOptionType(i) = 3 Then
                             ctDisplay(i) = ctDisplay(i) & " (x)"
                         End If
                     Else

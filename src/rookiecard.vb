@@ -6,6 +6,7 @@ Public Class rookiecard
     Dim sCollege As String
 
     Public Sub OnShowFromLink(webui As WebUI, activePageHandler As IPageHandler, quueryStringParams As Dictionary(Of String, Object)) Implements IPageModal.OnShowFromLink
+        g_SelectedPID = quueryStringParams("playerID")
     End Sub
 
     Public Sub OnHostPageLoad(webui As WebUI, activePageHandler As IPageHandler) Implements IPageModal.OnHostPageLoad
