@@ -33,10 +33,10 @@ Module ModGlobals
     Public LastUser As Integer
     Public MPCommishLogin As Boolean
     Public sActiveForm As String
+    Public UseCardOrder As Boolean
     ''' <summary>
     ''' The player ids that the cards step through, from slot 1; a 0 ends the list.
     ''' </summary>
-    Public UseCardOrder As Boolean
     Public CardOrder(1800) As Integer
     Public CardLocation As Integer
     Public g_SelectedPID As Integer
