@@ -29,6 +29,18 @@ Public Class PlayerCardTests
     End Sub
 
     <Fact>
+    Sub AnInactivePlayerIsShownUnderTheAffiliate()
+        RunProgram("INSERT INTO Teams (TeamID, AffilID, CityName, TeamName, LogoPath, PrimeColor, SecondColor) VALUES (3, 0, 'Maine', 'Cubs', 'cubs.png', 2644480, 16777215);
+                    UPDATE Teams SET AffilID = 3 WHERE TeamID = 1;
+                    UPDATE Players SET Inactive = 1, RightsHeld = 2 WHERE PlayerID = 4", "modal playercard playerID=4")
+
+        Dim header = Shown("#playercardheader")
+        Assert.Contains("background-color:#005A28", header)
+        Assert.Contains("2 YEARS HBL EXP", header)
+        Assert.Contains("BOSTON BEARSRIGHTS HELD BY DENVER -  #23", header)
+    End Sub
+
+    <Fact>
     Sub CardItemsFillRatingsContractBestsAndTraitsAndReturnTheChartData()
         Dim output = RunProgram("", "modal playercard playerID=1", "call ShowPlayerCardItems")
 
@@ -51,6 +63,29 @@ Public Class PlayerCardTests
         Assert.DoesNotContain("Ball Handler", Shown("#playertypes"))
         Assert.Contains("Consistency</div>Very High", Shown("#personalitytraits"))
         Assert.Contains("Motivation</div>High", Shown("#personalitytraits"))
+    End Sub
+
+    <Fact>
+    Sub ContractLinesMarkOptionsTendersAndCapHolds()
+        RunProgram("UPDATE Players SET OptionType1 = 2 WHERE PlayerID = 4;
+                    UPDATE Players SET ContractYear1 = 500 WHERE PlayerID = 3", "modal playercard playerID=4", "call ShowPlayerCardItems")
+        Assert.Contains("2021-2022 : </b>$0,800 (t)</div>", Shown("#contractinfo"))
+
+        g_webUI.Execute("modal playercard playerID=2")
+        g_webUI.Execute("call ShowPlayerCardItems")
+        Assert.Contains("2021-2022 : </b>$0,900 [RFA tender]</div>", Shown("#contractinfo"))
+
+        g_webUI.Execute("modal playercard playerID=3")
+        g_webUI.Execute("call ShowPlayerCardItems")
+        Assert.Contains("2021-2022 : </b>$0,500 [BRFA cap hold]</div>", Shown("#contractinfo"))
+    End Sub
+
+    <Fact>
+    Sub ACurrentSeasonAlreadyStoredIsNotAddedAgain()
+        Dim output = RunProgram("INSERT INTO Ratings VALUES ('P0001', 2021, 90, 80, 76, 38, 50, 18, 78, 68)", "modal playercard playerID=1", "call ShowPlayerCardItems")
+
+        Assert.Contains("xlabels = 0,2019,2020,2021" & vbLf, output)
+        Assert.Contains("xscr = 0,80,82,90" & vbLf, output)
     End Sub
 
     <Fact>
@@ -93,18 +128,21 @@ Public Class PlayerCardTests
     <Fact>
     Sub PreviousAndNextWalkTheCardOrderAndWrapAround()
         RunProgram("", "modal playercard playerID=2")
+        ' A list page showing Diaz, Jones and Smith, with Jones's card opened.
+        SetCardOrder(2, 4, 2, 1)
 
         g_webUI.Execute("call ShowNextPlayer")
         Assert.Equal(1, g_SelectedPID)
         g_webUI.Execute("call ShowNextPlayer")
-        Assert.Contains("<b>JONES</b>", Shown("#playercardheader"))
-        g_webUI.Execute("call ShowLastPlayer")
-        g_webUI.Execute("call ShowLastPlayer")
         Assert.Equal(4, g_SelectedPID)
         Assert.Contains("<b>DIAZ</b>", Shown("#playercardheader"))
-        g_webUI.Execute("call ShowNextPlayer")
+        g_webUI.Execute("call ShowLastPlayer")
         Assert.Equal(1, g_SelectedPID)
+        Assert.Contains("<b>SMITH</b>", Shown("#playercardheader"))
+        g_webUI.Execute("call ShowLastPlayer")
+        Assert.Equal(2, g_SelectedPID)
         Assert.Equal("vbDisplayNewPlayerCard()", g_webUI.Scripts.Last())
+        Assert.Equal("Y", g_webUI.Execute("call ShowPlayerCardItems")("cardorder"))
     End Sub
 
     <Fact>

@@ -70,12 +70,15 @@ Public Class RookieCardTests
 
     <Fact>
     Sub PreviousAndNextRookieWalkTheCardOrder()
-        RunProgram("", "modal rookiecard playerID=3", "call ShowLastRookie")
-        Assert.Equal(4, g_SelectedPID)
-        Assert.Contains("<b>DIAZ</b>", Shown("#rookiecardheader"))
+        RunProgram("", "modal rookiecard playerID=3")
+        SetCardOrder(1, 3, 1)
 
-        g_webUI.Execute("call ShowNextRookie")
+        g_webUI.Execute("call ShowLastRookie")
         Assert.Equal(1, g_SelectedPID)
         Assert.Contains("<b>SMITH</b>", Shown("#rookiecardheader"))
+        g_webUI.Execute("call ShowNextRookie")
+        Assert.Equal(3, g_SelectedPID)
+        Assert.Contains("<b>LEE</b>", Shown("#rookiecardheader"))
+        Assert.Equal("Y", g_webUI.Execute("call ShowRookieCardItems")("cardorder"))
     End Sub
 End Class

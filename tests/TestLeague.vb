@@ -50,6 +50,16 @@ Module TestLeague
     End Sub
 
     ''' <summary>
+    ''' Fills the card order as a list page does: its players from slot 1, the opened card at location.
+    ''' </summary>
+    Sub SetCardOrder(location As Integer, ParamArray playerIDs() As Integer)
+        Array.Clear(CardOrder, 0, CardOrder.Length)
+        playerIDs.CopyTo(CardOrder, 1)
+        CardLocation = location
+        UseCardOrder = True
+    End Sub
+
+    ''' <summary>
     ''' What an element of the page now holds.
     ''' </summary>
     Function Shown(selector As String) As String

@@ -80,6 +80,23 @@ Public Class UserMenuTests
     End Sub
 
     <Fact>
+    Sub AMultiplayerCoachListsOnlyHimselfUntilHisOfficeMakesHimCommissioner()
+        RunProgram("UPDATE League SET IsMPLeague = 1, GameType = 3", "call loadLogin i1=1", "page dates")
+        Assert.Equal("<div class='item' data-value='1'>Sam Reed</div>", Shown("#ddselectlogin"))
+        Assert.Contains("_e.include.updateUserMenuStatus('1','F','T','T','F', 'T', 'T')", g_webUI.Scripts)
+
+        g_webUI.Execute("call loadOffice")
+        g_webUI.Execute("page dates")
+        Assert.StartsWith("<div class='item' data-value='0'>Commissioner</div>", Shown("#ddselectlogin"))
+        Assert.Equal(1, League.TeamLoaded)
+
+        RunProgram("UPDATE League SET IsMPLeague = 1, GameType = 2", "call loadLogin i1=2", "call loadOffice")
+        Assert.False(MPCommishLogin)
+        Assert.Equal(1, League.LeagueLoaded)
+        Assert.Equal(0, League.TeamLoaded)
+    End Sub
+
+    <Fact>
     Sub LoginSwitchesTheUserAndHisTeam()
         Assert.Contains("html/dashboard.html", RunProgram("", "call loadLogin i1=1"))
         Assert.Equal(1, UserLoaded)
