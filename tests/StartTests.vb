@@ -17,6 +17,8 @@ Public Class StartTests
         Assert.Equal(4, CurrentStatsList.Count)
         Assert.Null(CurrentStatsList.Item(4).PPG)
         Assert.NotNull(g_ownerDB(2))
+        ' Until a list page sets its own, the cards step through the players in id order.
+        Assert.Equal({1, 2, 3, 4, 0}, CardOrder.Skip(1).Take(5))
     End Sub
 
     <Fact>
