@@ -8,6 +8,7 @@ Module Program
             Return
         End If
         LoadLeague(args(0))
+        MPCommishLogin = True ' the commissioner (UserLoaded 0) starts logged in, as his office logs him in
         g_webUI = New ElectricUI.WebUI()
         g_webUI.Run(Console.In)
     End Sub

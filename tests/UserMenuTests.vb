@@ -9,7 +9,7 @@ Public Class UserMenuTests
         Assert.DoesNotContain("CALL", Shown("#mnuPhone"))
         Assert.Equal("<div class='item' data-value='0'>Commissioner</div><div class='item' data-value='1'>Sam Reed</div><div class='item' data-value='2'>Pat Gray</div>", Shown("#ddselectlogin"))
         Assert.Contains("nonplayers/default.png", Shown("#imguser"))
-        Assert.Contains("_e.include.updateUserMenuStatus('0','T','T','F','F', 'T', 'T')", g_webUI.Scripts)
+        Assert.Contains("_e.include.updateUserMenuStatus('0','T','T','F','T', 'T', 'T')", g_webUI.Scripts)
         Assert.Contains("Key Dates", Shown("#topheading"))
         Assert.Contains(">1</div>", Shown("#mnuAlerts"))
         Assert.Contains("John Smith - Sprained Ankle (5 days)", Shown("#alerttext"))
@@ -22,14 +22,14 @@ Public Class UserMenuTests
 
         Assert.Contains(">2</div>", Shown("#mnuEmail"))
         Assert.Contains("CALL", Shown("#mnuPhone"))
-        Assert.Contains("_e.include.updateUserMenuStatus('1','F','T','F','F', 'T', 'T')", g_webUI.Scripts)
+        Assert.Contains("_e.include.updateUserMenuStatus('1','F','T','F','T', 'T', 'T')", g_webUI.Scripts)
         Assert.Equal("<div class='field'><textarea id='txtNotes'>No notes</textarea></div>", Shown("#notesform"))
 
         ' A coach without a team: no alerts, no rights, and her default photo.
         g_webUI.Execute("call loadLogin i1=2")
         g_webUI.Execute("page dates")
         Assert.Equal("<i class='bell icon'></i></div>", Shown("#mnuAlerts"))
-        Assert.Contains("_e.include.updateUserMenuStatus('2','F','F','F','F', 'F', 'F')", g_webUI.Scripts)
+        Assert.Contains("_e.include.updateUserMenuStatus('2','F','F','F','T', 'F', 'F')", g_webUI.Scripts)
         Assert.Contains("nonplayers/defaultF.png", Shown("#imguser"))
         Assert.Contains("Call the Bears about a job.", Shown("#notesform"))
     End Sub
@@ -38,11 +38,11 @@ Public Class UserMenuTests
     Sub TheStageAndTheSigningWindowFollowTheGameDate()
         RunProgram("UPDATE League SET GameDate = 300", "page dates")
         Assert.Equal("Playoffs", Shown("#stage"))
-        Assert.Contains("_e.include.updateUserMenuStatus('0','T','T','F','F', 'F', 'F')", g_webUI.Scripts)
+        Assert.Contains("_e.include.updateUserMenuStatus('0','T','T','F','T', 'F', 'F')", g_webUI.Scripts)
 
         RunProgram("UPDATE League SET GameDate = 50", "page dates")
         Assert.Equal("Offseason", Shown("#stage"))
-        Assert.Contains("_e.include.updateUserMenuStatus('0','T','T','F','F', 'F', 'T')", g_webUI.Scripts)
+        Assert.Contains("_e.include.updateUserMenuStatus('0','T','T','F','T', 'F', 'T')", g_webUI.Scripts)
     End Sub
 
     <Fact>
@@ -80,18 +80,17 @@ Public Class UserMenuTests
     End Sub
 
     <Fact>
-    Sub AMultiplayerCoachListsOnlyHimselfUntilHisOfficeMakesHimCommissioner()
-        RunProgram("UPDATE League SET IsMPLeague = 1, GameType = 3", "call loadLogin i1=1", "page dates")
-        Assert.Equal("<div class='item' data-value='1'>Sam Reed</div>", Shown("#ddselectlogin"))
-        Assert.Contains("_e.include.updateUserMenuStatus('1','F','T','T','F', 'T', 'T')", g_webUI.Scripts)
+    Sub AMultiplayerLeagueStartsWithTheCommissionerLoggedIn()
+        RunProgram("UPDATE League SET IsMPLeague = 1, GameType = 3", "page dates")
+        Assert.Equal("<div class='item' data-value='0'>Commissioner</div><div class='item' data-value='1'>Sam Reed</div><div class='item' data-value='2'>Pat Gray</div>", Shown("#ddselectlogin"))
+        Assert.Contains("_e.include.updateUserMenuStatus('0','T','T','T','T', 'T', 'T')", g_webUI.Scripts)
 
+        g_webUI.Execute("call loadLogin i1=1")
         g_webUI.Execute("call loadOffice")
-        g_webUI.Execute("page dates")
-        Assert.StartsWith("<div class='item' data-value='0'>Commissioner</div>", Shown("#ddselectlogin"))
+        Assert.True(MPCommishLogin)
         Assert.Equal(1, League.TeamLoaded)
 
         RunProgram("UPDATE League SET IsMPLeague = 1, GameType = 2", "call loadLogin i1=2", "call loadOffice")
-        Assert.False(MPCommishLogin)
         Assert.Equal(1, League.LeagueLoaded)
         Assert.Equal(0, League.TeamLoaded)
     End Sub
