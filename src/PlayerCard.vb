@@ -177,10 +177,10 @@ Partial Public Class playercard
             sTeam = "FREE AGENT"
         End If
 
-        ' Rights held by another team are appended to the team text. This applies to free agents
-        ' as well.
+        ' Rights held by another team are appended to the team text after a comma. This applies to
+        ' free agents as well.
         If plrSelected.RightsHeld > 0 Then
-            sTeam = sTeam & UCase("Rights Held by " & TeamList.Item(plrSelected.RightsHeld).GetCityName())
+            sTeam = sTeam & UCase(", Rights Held by " & TeamList.Item(plrSelected.RightsHeld).GetCityName())
         End If
 
         'Get Flag for Player

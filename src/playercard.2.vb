@@ -291,10 +291,10 @@ Partial Public Class playercard
             HTML += "</div>"
             HTML += "<div class='value' style='display:flex; align-items:left; margin-top:5px'>"
             If League.RatingMode = 1 Then
-                ' Endurance is rescaled here. 97 gives Int(8.5) = 8. 80 or 81 gives 0 and stays 0.
-                ' Anything below 80 goes negative and is shown as 1.
+                ' Endurance is rescaled here. 97 gives Int(8.5) = 8. Anything below 82 gives 0 or
+                ' less and is shown as 1.
                 EnduranceRating = Int((.Endurance - 80) / 2)
-                If EnduranceRating < 0 Then EnduranceRating = 1
+                If EnduranceRating < 1 Then EnduranceRating = 1
                 HTML &= EnduranceRating
             Else
                 HTML &= .Endurance
@@ -344,7 +344,7 @@ Partial Public Class playercard
                 ' This must stay the same formula as the endurance display above, or the number
                 ' and its bar will disagree. Endurance 97 sends 80 here.
                 EnduranceRating = Int((.Endurance - 80) / 2)
-                If EnduranceRating < 0 Then EnduranceRating = 1
+                If EnduranceRating < 1 Then EnduranceRating = 1
                 pData.Add("en", EnduranceRating * 10)
             Else
                 pData.Add("fgi", DisplayFGRating(.PlayerID, "I"))

@@ -351,7 +351,7 @@ Partial Public Class playercard
                     ' decides the position.
                     i = 1800
                 ElseIf i = 1800 Then
-                    CardLocation = 1799
+                    CardLocation = 1800
                 End If
             Next
 

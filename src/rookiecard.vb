@@ -537,7 +537,7 @@ Public Class rookiecard
                     i = 1800
                 ElseIf i = 1800 Then
                     ' This is reached only when no slot from 1 to 1799 held a zero.
-                    CardLocation = 1799
+                    CardLocation = 1800
                 End If
             Next
             g_SelectedPID = CardOrder(CardLocation)
