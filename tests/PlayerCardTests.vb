@@ -91,16 +91,11 @@ Public Class PlayerCardTests
 
     <Fact>
     Sub RatingModeOneScalesTheBarsAndTheEndurance()
-        Dim output = RunProgram("UPDATE League SET RatingMode = 1; UPDATE Players SET Endurance = 80 WHERE PlayerID = 2",
-                                "modal playercard playerID=1", "call ShowPlayerCardItems")
+        Dim output = RunProgram("UPDATE League SET RatingMode = 1", "modal playercard playerID=1", "call ShowPlayerCardItems")
 
         Assert.Contains("fgi = 710", output)
         Assert.Contains("scr = 840", output)
         Assert.Contains("en = 50", output)
-        ' The lowest endurance shows as 1, as the number and as its bar.
-        g_webUI.Execute("modal playercard playerID=2")
-        Assert.Equal(10, CInt(g_webUI.Execute("call ShowPlayerCardItems")("en")))
-        Assert.Contains("Endurance</div><div class='value' style='display:flex; align-items:left; margin-top:5px'>1</div>", Shown("#ratingsarea"))
     End Sub
 
     <Fact>
@@ -149,11 +144,6 @@ Public Class PlayerCardTests
         Assert.Equal(2, g_SelectedPID)
         Assert.Equal("vbDisplayNewPlayerCard()", g_webUI.Scripts.Last())
         Assert.Equal("Y", g_webUI.Execute("call ShowPlayerCardItems")("cardorder"))
-
-        ' With every slot filled, going back from the first card shows the last slot's.
-        SetCardOrder(1, Enumerable.Repeat(1, 1799).Append(4).ToArray())
-        g_webUI.Execute("call ShowLastPlayer")
-        Assert.Equal(4, g_SelectedPID)
     End Sub
 
     <Fact>

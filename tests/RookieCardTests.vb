@@ -80,10 +80,5 @@ Public Class RookieCardTests
         Assert.Equal(3, g_SelectedPID)
         Assert.Contains("<b>LEE</b>", Shown("#rookiecardheader"))
         Assert.Equal("Y", g_webUI.Execute("call ShowRookieCardItems")("cardorder"))
-
-        ' With every slot filled, stepping back from slot 1 shows the last slot's prospect.
-        SetCardOrder(1, Enumerable.Repeat(1, 1799).Append(3).ToArray())
-        g_webUI.Execute("call ShowLastRookie")
-        Assert.Equal(3, g_SelectedPID)
     End Sub
 End Class

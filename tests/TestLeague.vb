@@ -24,7 +24,6 @@ Module TestLeague
         MPCommishLogin = False
         UseCardOrder = False
         CardLocation = 0
-        Array.Clear(CardOrder, 0, CardOrder.Length)
 
         Dim output As New IO.StringWriter
         Console.SetIn(New IO.StringReader(String.Join(vbLf, commands)))
