@@ -56,7 +56,6 @@ Partial Public Class playercard
     Private Function ShowPlayerCard()
         Dim sHTML As String
         Dim plrSelected As clsPlayer = PlayerList.Item(g_SelectedPID)
-        plrSelected.GetUniqueID()
 
         Dim TeamID As Integer
         ' An inactive player on a team numbered 32 or lower is shown under that team's affiliate,

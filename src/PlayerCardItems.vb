@@ -1,5 +1,4 @@
 Partial Public Class playercard
-    Implements ElectricUI.IPageModal
 #Region "Display Individual Player"
     ''' <summary>
     ''' Fills four page sections straight away through g_webUI.html (ratings, contract, career
@@ -45,7 +44,7 @@ Partial Public Class playercard
             ' An inactive player whose TeamID is 32 or less takes colours from that team's AffilID
             ' instead. A TeamID of 0 or less with an active player falls through to the black and
             ' white defaults below.
-            If .TeamID <= 32& And .Inactive = True Then
+            If .TeamID <= 32 And .Inactive = True Then
                 iTeam = TeamList.Item(.TeamID).AffilID
             Else
                 iTeam = .TeamID
@@ -396,7 +395,7 @@ Partial Public Class playercard
 
             ' Bird years are shown only under FinanceModel 0 for a player whose TeamID is 32 or
             ' less; every other case shows N/A.
-            If League.FinanceModel = 0 And .TeamID <= 32& Then
+            If League.FinanceModel = 0 And .TeamID <= 32 Then
                 sBirdYears = .BirdYears
             Else
                 sBirdYears = "N/A"

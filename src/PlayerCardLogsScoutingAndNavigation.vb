@@ -1,7 +1,4 @@
-Imports ElectricUI
-
 Partial Public Class playercard
-    Implements IPageModal
 
 
     Public Function ShowPCGameLogs()
@@ -139,7 +136,6 @@ Partial Public Class playercard
         ' All these arrays are read from index 1, with coach slots 1 to 4 and rating columns 1 to
         ' 8. Index 0 is never used.
         Dim sRatings(4, 8) As String
-        Dim sStatus As String
         Dim bMin(3, 4), bMax(3, 4) As Integer
         Dim iCoachEval(3) As Double
 

@@ -1,11 +1,8 @@
 Imports ElectricUI
-Imports ElectricUI.CommandBarButton
 
 Public Class dates
     Inherits BasePageHandler
     Implements ICustomPageBackground
-
-    Private iLgFinances As Integer
 
     Public Overrides Sub OnLoadStart(ByVal webui As ElectricUI.WebUI, ByVal queryStringParams As System.Collections.Specialized.NameValueCollection)
         ' Set at load start, before OnLoadEnd fills the window header.

@@ -1,6 +1,5 @@
 Option Explicit On
 Imports ElectricUI
-Imports ElectricUI.Au
 Imports System
 Imports System.Collections.Generic
 Imports System.Collections.Specialized
