@@ -13,8 +13,8 @@ Partial Public Class playercard
     Private sColor5 As String
     Private sColor6 As String
 
-    Public Sub OnShowFromLink(webui As ElectricUI.WebUI, activePageHandler As ElectricUI.IPageHandler, quueryStringParams As Dictionary(Of String, Object)) Implements ElectricUI.IPageModal.OnShowFromLink
-        g_SelectedPID = quueryStringParams("playerID")
+    Public Sub OnShowFromLink(webui As ElectricUI.WebUI, activePageHandler As ElectricUI.IPageHandler, queryStringParams As Dictionary(Of String, Object)) Implements ElectricUI.IPageModal.OnShowFromLink
+        g_SelectedPID = queryStringParams("playerID")
     End Sub
 
     Public Sub OnHostPageLoad(webui As ElectricUI.WebUI, activePageHandler As ElectricUI.IPageHandler) Implements ElectricUI.IPageModal.OnHostPageLoad
@@ -35,8 +35,7 @@ Partial Public Class playercard
             webui.setCenterWindowRegion(sTempName)
         End If
 
-        Dim sTempDate As String = GetToday()
-        webui.setRightWindowRegion(sTempDate)
+        webui.setRightWindowRegion(GetToday())
 
         ShowPlayerCard()
 

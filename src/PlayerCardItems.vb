@@ -468,12 +468,10 @@ Partial Public Class playercard
             g_webUI.html("#contractinfo", HTML, False)
 
             'Display Career Bests and Career Awards
-            Dim uniqueID As String
-            uniqueID = .GetUniqueID
             AwardCnt = 0
             ' Single quotes in the unique ID are doubled so the ID stays inside the SQL string
             ' literal. The Desc ordering has no effect on the count below.
-            qResults = g_gameDB.loadDataListSQL("SELECT Season, PlayerName, AwardName FROM Awards Where PlayerID = '" & (Replace(uniqueID, "'", "''") & "'") & " ORDER BY Season Desc")
+            qResults = g_gameDB.loadDataListSQL("SELECT Season, PlayerName, AwardName FROM Awards Where PlayerID = '" & (Replace(.GetUniqueID, "'", "''") & "'") & " ORDER BY Season Desc")
             For Each qRcd In qResults
                 playerAward = True
                 ' A row counts only when its stored PlayerName equals first name, one space, last

@@ -15,7 +15,6 @@ Public Class dates
 
     Public Overrides Sub OnLoadEnd(ByVal webui As ElectricUI.WebUI, ByVal queryStringParams As System.Collections.Specialized.NameValueCollection)
         Dim leaguename As String
-        Dim tday As String
 
         leaguename = League.GetLeagueName(League.LeagueLoaded)
 
@@ -27,8 +26,7 @@ Public Class dates
             webui.setCenterWindowRegion(leaguename)
         End If
 
-        tday = GetToday()
-        webui.setRightWindowRegion(tday)
+        webui.setRightWindowRegion(GetToday())
     End Sub
 
     Public Overrides Sub CloseDown(ByVal webui As ElectricUI.WebUI)

@@ -34,32 +34,29 @@ Public Class milestones
     End Sub
 
     Public Overrides Sub OnLoadEnd(ByVal webui As ElectricUI.WebUI, ByVal queryStringParams As System.Collections.Specialized.NameValueCollection)
-        Dim ControlString As String
         Dim sLogoPath As String
-        Dim sOptionsControls As String
-        Dim sWorldSeriesTopper As String
+        Dim sLeagueHeading As String
+        Dim sLeagueName As String
 
 
-        sWorldSeriesTopper = League.GetLeagueName(League.LeagueLoaded)
+        sLeagueName = League.GetLeagueName(League.LeagueLoaded)
         sLogoPath = League.GetLogoPath() & League.GetLeagueLogoPath(League.LeagueLoaded)
         ' The logo image is added only when its file exists on disk. Otherwise the centre region
         ' shows just the league name.
         If fileExists(sLogoPath) Then
-            webui.setCenterWindowRegion("<img style=vertical-align:middle height=27 src=disk://graphics/logos/" & League.GetLeagueLogoPath(League.LeagueLoaded) & ">" & " " & sWorldSeriesTopper)
+            webui.setCenterWindowRegion("<img style=vertical-align:middle height=27 src=disk://graphics/logos/" & League.GetLeagueLogoPath(League.LeagueLoaded) & ">" & " " & sLeagueName)
 
         Else
-            webui.setCenterWindowRegion(sWorldSeriesTopper)
+            webui.setCenterWindowRegion(sLeagueName)
 
         End If
 
-        ControlString = GetToday()
-
-        webui.setRightWindowRegion(ControlString)
+        webui.setRightWindowRegion(GetToday())
 
         ' This heading always uses league 1's logo and name, whichever league is loaded.
-        sOptionsControls = "<image src='" & "disk://graphics/logos/" & League.GetLeagueLogoPath(1) & "' height='40px' width='40px'>" & "<font style='font-family: Oswald; font-size: 26pt'>" & League.GetLeagueName(1) & "</font>"
+        sLeagueHeading = "<image src='" & "disk://graphics/logos/" & League.GetLeagueLogoPath(1) & "' height='40px' width='40px'>" & "<font style='font-family: Oswald; font-size: 26pt'>" & League.GetLeagueName(1) & "</font>"
 
-        g_webUI.html("#leagueheading", sOptionsControls & "", False)
+        g_webUI.html("#leagueheading", sLeagueHeading & "", False)
 
     End Sub
 

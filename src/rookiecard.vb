@@ -5,8 +5,8 @@ Public Class rookiecard
     Implements IPageModal
     Dim sCollege As String
 
-    Public Sub OnShowFromLink(webui As WebUI, activePageHandler As IPageHandler, quueryStringParams As Dictionary(Of String, Object)) Implements IPageModal.OnShowFromLink
-        g_SelectedPID = quueryStringParams("playerID")
+    Public Sub OnShowFromLink(webui As WebUI, activePageHandler As IPageHandler, queryStringParams As Dictionary(Of String, Object)) Implements IPageModal.OnShowFromLink
+        g_SelectedPID = queryStringParams("playerID")
     End Sub
 
     Public Sub OnHostPageLoad(webui As WebUI, activePageHandler As IPageHandler) Implements IPageModal.OnHostPageLoad
@@ -22,8 +22,7 @@ Public Class rookiecard
         Else
             webui.setCenterWindowRegion(sLeagueName)
         End If
-        Dim dLeagueDate As String = GetToday()
-        webui.setRightWindowRegion(dLeagueDate)
+        webui.setRightWindowRegion(GetToday())
         ' The header HTML has to be in place before vbDisplayRookieCard runs.
         ShowRookieCardBasic()
 
@@ -430,9 +429,9 @@ Public Class rookiecard
     Public Function ShowRookieStats()
         Dim sHTML As New StringBuilder
         Dim dtResults As New List(Of Dictionary(Of String, Object))
-        ' The aHtml slots hold career totals and the res slots hold the formatted career cells.
+        ' The aTotals slots hold career totals and the res slots hold the formatted career cells.
         ' Each total uses the same index as its column, and some slots stay unused.
-        Dim aHtml(29) As Integer
+        Dim aTotals(29) As Integer
         Dim res(29) As String
 
         sHTML.Append("<thead><tr><th>Season</th><th>Team</th><th>G</th><th>MPG</th><th>PPG</th><th>APG</th><th>RPG</th><th>DRPG</th><th>ORPG</th><th>SPG</th><th>BPG</th><th>TOPG</th><th>FG%</th><th>3P%</th><th>FT%</th></tr></thead>")
@@ -443,55 +442,55 @@ Public Class rookiecard
         dtResults = g_gameDB.loadDataListSQL("SELECT LeagueID, SeasonID, Team, G, GS, Minutes, MPG, PPG, Points, FGA, FGM, FGPct, FTA, FTM, FTPct, FG3PA, FG3PM, FG3PPCt, APG, Assists, RPG, DRPG, DRebs, ORPG, ORebs, SPG, Steals, BPG, Blocks, TOPG, Turnovers, DQ FROM SeasonStats Where PlayerID = '" & Replace(PlayerList.Item(g_SelectedPID).GetUniqueID, "'", "''") & "' ORDER BY SeasonID Desc, Key Desc")
         For Each itmFound In dtResults
             sHTML.Append("<tr><td>" & itmFound("SeasonID") & "</td><td>" & itmFound("Team") & "</td><td>" & itmFound("G") & "</td><td>" & Format(itmFound("MPG"), "0.0") & "</td><td>" & Format(itmFound("PPG"), "0.0") & "</td><td>" & Format(itmFound("APG"), "0.0") & "</td><td>" & Format(itmFound("RPG"), "0.0") & "</td><td>" & Format(itmFound("DRPG"), "0.0") & "</td><td>" & Format(itmFound("ORPG"), "0.0") & "</td><td>" & Format(itmFound("SPG"), "0.0") & "</td><td>" & Format(itmFound("BPG"), "0.0") & "</td><td>" & Format(itmFound("TOPG"), "0.0") & "</td><td>" & Format(itmFound("FGPct"), ".000") & "</td><td>" & Format(itmFound("FG3PPct"), ".000") & "</td><td>" & Format(itmFound("FTPct"), ".000") & "</td></tr>")
-            aHtml(2) += itmFound("G")
-            aHtml(3) += itmFound("GS")
-            aHtml(4) += itmFound("Minutes")
-            aHtml(13) += itmFound("Points")
-            aHtml(14) += itmFound("FGM")
-            aHtml(15) += itmFound("FGA")
-            aHtml(17) += itmFound("FTM")
-            aHtml(18) += itmFound("FTA")
-            aHtml(20) += itmFound("FG3PM")
-            aHtml(21) += itmFound("FG3PA")
-            aHtml(23) += itmFound("Assists")
-            aHtml(24) += itmFound("DRebs")
-            aHtml(25) += itmFound("ORebs")
-            aHtml(26) += itmFound("Steals")
-            aHtml(27) += itmFound("Blocks")
-            aHtml(28) += itmFound("Turnovers")
-            aHtml(29) += itmFound("DQ")
+            aTotals(2) += itmFound("G")
+            aTotals(3) += itmFound("GS")
+            aTotals(4) += itmFound("Minutes")
+            aTotals(13) += itmFound("Points")
+            aTotals(14) += itmFound("FGM")
+            aTotals(15) += itmFound("FGA")
+            aTotals(17) += itmFound("FTM")
+            aTotals(18) += itmFound("FTA")
+            aTotals(20) += itmFound("FG3PM")
+            aTotals(21) += itmFound("FG3PA")
+            aTotals(23) += itmFound("Assists")
+            aTotals(24) += itmFound("DRebs")
+            aTotals(25) += itmFound("ORebs")
+            aTotals(26) += itmFound("Steals")
+            aTotals(27) += itmFound("Blocks")
+            aTotals(28) += itmFound("Turnovers")
+            aTotals(29) += itmFound("DQ")
         Next
 
         ' Career per-game values come from the career totals, not from averaging the season
         ' averages. For example, 300 points in 30 games plus 50 points in 10 games gives 350 / 40
         ' = 8.8.
-        If aHtml(2) > 0 Then
-            res(4) = Format(aHtml(4) / aHtml(2), "0.0")
-            res(5) = Format(aHtml(13) / aHtml(2), "0.0")
-            res(6) = Format(aHtml(23) / aHtml(2), "0.0")
-            res(7) = Format((aHtml(24) + aHtml(25)) / aHtml(2), "0.0")
-            res(8) = Format((aHtml(24)) / aHtml(2), "0.0")
-            res(9) = Format((aHtml(25)) / aHtml(2), "0.0")
-            res(10) = Format((aHtml(26)) / aHtml(2), "0.0")
-            res(11) = Format((aHtml(27)) / aHtml(2), "0.0")
-            res(12) = Format(aHtml(28) / aHtml(2), "0.0")
+        If aTotals(2) > 0 Then
+            res(4) = Format(aTotals(4) / aTotals(2), "0.0")
+            res(5) = Format(aTotals(13) / aTotals(2), "0.0")
+            res(6) = Format(aTotals(23) / aTotals(2), "0.0")
+            res(7) = Format((aTotals(24) + aTotals(25)) / aTotals(2), "0.0")
+            res(8) = Format((aTotals(24)) / aTotals(2), "0.0")
+            res(9) = Format((aTotals(25)) / aTotals(2), "0.0")
+            res(10) = Format((aTotals(26)) / aTotals(2), "0.0")
+            res(11) = Format((aTotals(27)) / aTotals(2), "0.0")
+            res(12) = Format(aTotals(28) / aTotals(2), "0.0")
 
             ' Each percentage falls back to .000 when there were no attempts, which avoids
             ' dividing by zero. For example, 45 makes out of 100 attempts shows as .450.
-            If aHtml(15) > 0 Then
-                res(16) = Format(aHtml(14) / aHtml(15), ".000")
+            If aTotals(15) > 0 Then
+                res(16) = Format(aTotals(14) / aTotals(15), ".000")
             Else
                 res(16) = ".000"
             End If
 
-            If aHtml(18) > 0 Then
-                res(19) = Format(aHtml(17) / aHtml(18), ".000")
+            If aTotals(18) > 0 Then
+                res(19) = Format(aTotals(17) / aTotals(18), ".000")
             Else
                 res(19) = ".000"
             End If
 
-            If aHtml(21) > 0 Then
-                res(22) = Format(aHtml(20) / aHtml(21), ".000")
+            If aTotals(21) > 0 Then
+                res(22) = Format(aTotals(20) / aTotals(21), ".000")
             Else
                 res(22) = ".000"
             End If
@@ -512,7 +511,7 @@ Public Class rookiecard
 
         ' The header lists FG%, 3P% and FT%, so the cells go in the order res(16), res(22),
         ' res(19) and not in index order.
-        sHTML.Append("<tr><td>CAREER</td><td></td><td>" & aHtml(2) & "</td><td>" & res(4) & "</td><td>" & res(5) & "</td><td>" & res(6) & "</td><td>" & res(7) & "</td><td>" & res(8) & "</td><td>" & res(9) & "</td><td>" & res(10) & "</td><td>" & res(11) & "</td><td>" & res(12) & "</td><td>" & res(16) & "</td><td>" & res(22) & "</td><td>" & res(19) & "</td></tr>")
+        sHTML.Append("<tr><td>CAREER</td><td></td><td>" & aTotals(2) & "</td><td>" & res(4) & "</td><td>" & res(5) & "</td><td>" & res(6) & "</td><td>" & res(7) & "</td><td>" & res(8) & "</td><td>" & res(9) & "</td><td>" & res(10) & "</td><td>" & res(11) & "</td><td>" & res(12) & "</td><td>" & res(16) & "</td><td>" & res(22) & "</td><td>" & res(19) & "</td></tr>")
 
         sHTML.Append("</tbody>")
         Return sHTML.ToString

@@ -38,7 +38,7 @@ End Interface
 ''' then shown (OnShow).
 ''' </summary>
 Public Interface IPageModal
-    Sub OnShowFromLink(webui As WebUI, activePageHandler As IPageHandler, quueryStringParams As Dictionary(Of String, Object))
+    Sub OnShowFromLink(webui As WebUI, activePageHandler As IPageHandler, queryStringParams As Dictionary(Of String, Object))
     Sub OnHostPageLoad(webui As WebUI, activePageHandler As IPageHandler)
     Sub OnHostPageCloseDown(webui As WebUI)
     Sub OnShow(webui As WebUI, activePageHandler As IPageHandler, params As Object)
